@@ -179,6 +179,7 @@ Public Class Form1
         culture = System.Globalization.CultureInfo.CreateSpecificCulture("en-us")
         culture.NumberFormat.NumberDecimalSeparator = "."
         culture.NumberFormat.NumberGroupSeparator = ""
+        System.Threading.Thread.CurrentThread.CurrentCulture = culture
     End Sub
 
     Private Sub plast_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles plast.CheckedChanged
