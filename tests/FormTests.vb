@@ -33,6 +33,12 @@ Public Class FormTests
         Return form
     End Function
 
+    Friend Shared Function Opened(samples As Integer) As Form1
+        Dim form = Shown()
+        ClickWithFile(form, form.opentxt, Record(samples), form.openb)
+        Return form
+    End Function
+
     <Fact>
     Public Sub StartShowsGraphButtonsAndFields()
         Using form = Shown()
@@ -71,8 +77,7 @@ Public Class FormTests
         Dim before = Threading.Thread.CurrentThread.CurrentCulture
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("it-IT")
         Try
-            Using form = Shown()
-                ClickWithFile(form, form.opentxt, Record(3), form.openb)
+            Using form = Opened(3)
                 Assert.Equal(0.02, form.zgc1.GraphPane.CurveList(0).Points(2).X, 6)
             End Using
         Finally
@@ -82,8 +87,7 @@ Public Class FormTests
 
     <Fact>
     Public Sub ResetRefitsTheRecord()
-        Using form = Shown()
-            ClickWithFile(form, form.opentxt, Record(101), form.openb)
+        Using form = Opened(101)
             form.zgc1.GraphPane.XAxis.Scale.Max = 0.3
             form.resetb.PerformClick()
             Dim pane = form.zgc1.GraphPane
@@ -95,8 +99,7 @@ Public Class FormTests
 
     <Fact>
     Public Sub GetImageSavesTheGraph()
-        Using form = Shown()
-            ClickWithFile(form, form.opentxt, Record(101), form.openb)
+        Using form = Opened(101)
             Dim path = IO.Path.GetTempFileName()
             ClickWithFile(form, form.saveimage, path, form.getimb)
             Using image = Drawing.Image.FromFile(path)

@@ -27,8 +27,7 @@ Public Class SpectrumTests
 
     <Fact>
     Public Sub CalculatePlotsTheConstantDuctilitySpectrumBelowTheElastic()
-        Using form = FormTests.Shown()
-            FormTests.ClickWithFile(form, form.opentxt, FormTests.Record(501), form.openb)
+        Using form = FormTests.Opened(501)
             Dim elastic = DirectCast(Spectrum(form).Clone(), ZedGraph.IPointList)
             form.plast.Checked = True
             form.duct.Value = 4
@@ -43,8 +42,7 @@ Public Class SpectrumTests
 
     <Fact>
     Public Sub ExportWritesOneLinePerPeriod()
-        Using form = FormTests.Shown()
-            FormTests.ClickWithFile(form, form.opentxt, FormTests.Record(501), form.openb)
+        Using form = FormTests.Opened(501)
             Dim points = Spectrum(form)
             Dim path = IO.Path.GetTempFileName()
             FormTests.ClickWithFile(form, form.savecsv, path, form.expb)
