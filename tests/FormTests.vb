@@ -2,12 +2,12 @@
 
 ' The record, plot and window jobs, through Form1 as the program creates it.
 Public Class FormTests
-    ' Writes a record of n samples, time t0 + 0.01*k and a 1 Hz sine of the given amplitude.
-    Friend Shared Function Record(n As Integer, Optional t0 As Double = 0, Optional amplitude As Double = 0.3) As String
+    ' Writes a record of n samples, time t0 + 0.01*k and a 1 Hz sine of amplitude 0.3.
+    Friend Shared Function Record(n As Integer, Optional t0 As Double = 0) As String
         Dim path = IO.Path.GetTempFileName()
         Dim lines As New List(Of String)
         For k = 0 To n - 1
-            lines.Add(String.Format(Globalization.CultureInfo.InvariantCulture, "{0}{1}{2}", t0 + 0.01 * k, If(k Mod 2 = 0, " ", ControlChars.Tab & ";"), amplitude * Math.Sin(2 * Math.PI * 0.01 * k)))
+            lines.Add(String.Format(Globalization.CultureInfo.InvariantCulture, "{0}{1}{2}", t0 + 0.01 * k, If(k Mod 2 = 0, " ", ControlChars.Tab & ";"), 0.3 * Math.Sin(2 * Math.PI * 0.01 * k)))
         Next
         File.WriteAllLines(path, lines)
         Return path
