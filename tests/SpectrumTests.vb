@@ -53,13 +53,13 @@ Public Class SpectrumTests
         End Using
     End Sub
 
-    ' Sa of each period of the table for a sine ground acceleration of amplitude 1 and period tg.
-    Private Shared Function SineSpectrum(tg As Double, ductility As Double) As Double()
+    ' Sa of each period of the table for a sine ground acceleration of amplitude 1 and period 1 s.
+    Private Shared Function SineSpectrum(ductility As Double) As Double()
         Dim n = 3001
         Dim at(n - 1), aa(n - 1), ta(400), sa(400) As Double
         For k = 0 To n - 1
             at(k) = 0.01 * k
-            aa(k) = Math.Sin(2 * Math.PI * at(k) / tg)
+            aa(k) = Math.Sin(2 * Math.PI * at(k))
         Next
         Form1.SPEPL(at(0), aa(0), ta(0), sa(0), n, 10, 0.05, ductility)
         Assert.Equal(0.0, ta(400))
@@ -68,11 +68,11 @@ Public Class SpectrumTests
 
     <Fact>
     Public Sub SpectrumOfASineMatchesTheOscillatorTheory()
-        Dim elastic = SineSpectrum(1.0, 1)
-        ' Resonance at T = Tg: A / (2 * damping ratio); a very short period: the peak ground acceleration.
+        Dim elastic = SineSpectrum(1)
+        ' Resonance at T = 1 s: A / (2 * damping ratio); a very short period: the peak ground acceleration.
         Assert.InRange(elastic(99), 9.5, 10.5)
         Assert.InRange(elastic(0), 0.97, 1.03)
-        Dim plastic = SineSpectrum(1.0, 3)
+        Dim plastic = SineSpectrum(3)
         For Each k In {0, 49, 99, 199, 399}
             Assert.InRange(plastic(k), 0.0, elastic(k) * 0.99)
         Next
