@@ -40,7 +40,7 @@ Public Class Form1
     End Sub
 
     Private Sub openb_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles openb.Click
-        opentxt.ShowDialog()
+        If opentxt.ShowDialog() <> DialogResult.OK Then Exit Sub
         If opentxt.FileName <> "" Then
             Dim readfile As New System.IO.StreamReader(opentxt.FileName)
             list.Clear()
@@ -81,7 +81,7 @@ Public Class Form1
     End Sub
 
     Private Sub expb_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles expb.Click
-        savecsv.ShowDialog()
+        If savecsv.ShowDialog() <> DialogResult.OK Then Exit Sub
         If savecsv.FileName <> "" Then
             Dim writetofile As New System.IO.StreamWriter(savecsv.FileName)
             Dim k As Integer
@@ -138,7 +138,7 @@ Public Class Form1
 
     Private Sub getimb_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles getimb.Click
         Dim myPane As GraphPane = zgc1.GraphPane
-        saveimage.ShowDialog()
+        If saveimage.ShowDialog() <> DialogResult.OK Then Exit Sub
         If saveimage.FileName <> "" Then
             Dim image As System.Drawing.Bitmap
             image = myPane.GetImage()

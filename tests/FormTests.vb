@@ -4,7 +4,7 @@
 Public Class FormTests
     ' Writes a record of n samples, time t0 + 0.01*k and a 1 Hz sine of amplitude 0.3.
     Friend Shared Function Record(n As Integer, Optional t0 As Double = 0) As String
-        Dim path = IO.Path.GetTempFileName()
+        Dim path = NewFile("record.txt")
         Dim lines As New List(Of String)
         For k = 0 To n - 1
             lines.Add(String.Format(Globalization.CultureInfo.InvariantCulture, "{0}{1}{2}", t0 + 0.01 * k, If(k Mod 2 = 0, " ", ControlChars.Tab & ";"), 0.3 * Math.Sin(2 * Math.PI * 0.01 * k)))
@@ -13,19 +13,27 @@ Public Class FormTests
         Return path
     End Function
 
-    ' Sets the dialog's FileName and clicks the button; a timer closes the dialog the click opens.
-    Friend Shared Sub ClickWithFile(form As Form, dialog As FileDialog, fileName As String, button As Button)
+    ' Sets the dialog's FileName and clicks the button; a timer answers the dialog the click opens
+    ' with its Open or Save button, or closes it for Cancel.
+    Friend Shared Sub ClickWithFile(form As Form, dialog As FileDialog, fileName As String, button As Button, Optional answer As DialogResult = DialogResult.OK)
         dialog.FileName = fileName
         Dim closer As New Timer With {.Interval = 100}
         AddHandler closer.Tick, Sub()
                                     For Each other In Application.OpenForms.Cast(Of Form).Where(Function(f) f IsNot form).ToList()
-                                        other.Close()
+                                        If answer = DialogResult.OK Then other.AcceptButton.PerformClick() Else other.Close()
                                     Next
                                 End Sub
         closer.Start()
         button.PerformClick()
         closer.Dispose()
     End Sub
+
+    ' A path in a new folder of its own: Save asks no overwrite question, and the dialog lists no
+    ' image, whose preview Mono's dialog makes on a thread that a quick answer can deadlock.
+    Friend Shared Function NewFile(name As String) As String
+        Dim folder = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString()))
+        Return IO.Path.Combine(folder.FullName, name)
+    End Function
 
     Friend Shared Function Shown() As Form1
         Dim form As New Form1
@@ -54,7 +62,7 @@ Public Class FormTests
     <Fact>
     Public Sub OpenPlotsTheRecordFittedAndReplacesIt()
         Using form = Shown()
-            ClickWithFile(form, form.opentxt, "", form.openb)
+            ClickWithFile(form, form.opentxt, Record(101), form.openb, DialogResult.Cancel)
             Assert.Empty(form.zgc1.GraphPane.CurveList)
 
             ClickWithFile(form, form.opentxt, Record(101), form.openb)
@@ -100,11 +108,14 @@ Public Class FormTests
     <Fact>
     Public Sub GetImageSavesTheGraph()
         Using form = Opened(101)
-            Dim path = IO.Path.GetTempFileName()
+            Dim path = NewFile("plot.bmp")
             ClickWithFile(form, form.saveimage, path, form.getimb)
             Using image = Drawing.Image.FromFile(path)
                 Assert.Equal(form.zgc1.GraphPane.Rect.Width, image.Width, 0)
             End Using
+            File.Delete(path)
+            ClickWithFile(form, form.saveimage, path, form.getimb, DialogResult.Cancel)
+            Assert.False(File.Exists(path))
         End Using
     End Sub
 

@@ -44,12 +44,15 @@ Public Class SpectrumTests
     Public Sub ExportWritesOneLinePerPeriod()
         Using form = FormTests.Opened(501)
             Dim points = Spectrum(form)
-            Dim path = IO.Path.GetTempFileName()
+            Dim path = FormTests.NewFile("spectrum.csv")
             FormTests.ClickWithFile(form, form.savecsv, path, form.expb)
             Dim lines = File.ReadAllLines(path)
             Assert.Equal(400, lines.Length)
             Assert.Equal(CStr(points(0).Y), lines(0).Split(";"c)(1))
             Assert.Equal("4;" & CStr(points(399).Y) & ";", lines(399))
+            File.Delete(path)
+            FormTests.ClickWithFile(form, form.savecsv, path, form.expb, DialogResult.Cancel)
+            Assert.False(File.Exists(path))
         End Using
     End Sub
 
