@@ -48,11 +48,11 @@ Public Class Form1
             Dim delim() As Char = ({" "c, ControlChars.Tab, ";"c})
             Dim ln, strings() As String
             nrig = 0
-            ' The first pass only counts lines so AA and AT get exactly nrig slots. Blank lines
-            ' are counted too.
+            ' The first pass only counts the lines that hold fields, so AA and AT get exactly nrig
+            ' slots. Blank lines are skipped in both passes.
             While readfile.Peek <> -1
                 ln = readfile.ReadLine
-                nrig = nrig + 1
+                If ln.Split(delim, StringSplitOptions.RemoveEmptyEntries).Length > 0 Then nrig = nrig + 1
             End While
             ReDim AA(nrig - 1)
             ReDim AT(nrig - 1)
@@ -65,6 +65,7 @@ Public Class Form1
                 ' Runs of spaces, tabs or semicolons count as one separator. Field 0 is time and
                 ' field 1 is acceleration, and CDbl parses them with the current culture.
                 strings = ln.Split(delim, StringSplitOptions.RemoveEmptyEntries)
+                If strings.Length = 0 Then Continue While
                 AT(k) = CDbl(strings(0))
                 AA(k) = CDbl(strings(1))
                 list.Add(AT(k), AA(k))

@@ -11,7 +11,8 @@ Public Class SpectrumTests
             form.Button1.PerformClick()
             Assert.Empty(form.zgc1.GraphPane.CurveList)
 
-            FormTests.ClickWithFile(form, form.opentxt, FormTests.Record(501), form.openb)
+            Dim record = FormTests.Record(501)
+            FormTests.ClickWithFile(form, form.opentxt, record, form.openb)
             Dim points = Spectrum(form)
             Dim pane = form.zgc1.GraphPane
             Assert.Equal({"Spectrum", "Period T", "Pseudo-acc. Sa"}, {pane.Title.Text, pane.XAxis.Title.Text, pane.YAxis.Title.Text})
@@ -22,6 +23,12 @@ Public Class SpectrumTests
             form.resetb.PerformClick()
             Assert.Equal("Spectrum", pane.Title.Text)
             Assert.Equal(4.8, pane.XAxis.Scale.Max, 4)
+
+            ' A trailing blank line holds no sample, so the spectrum stays the same.
+            Dim atTwoSeconds = points(199).Y
+            File.AppendAllText(record, Environment.NewLine)
+            FormTests.ClickWithFile(form, form.opentxt, record, form.openb)
+            Assert.Equal(atTwoSeconds, Spectrum(form)(199).Y)
         End Using
     End Sub
 
