@@ -57,21 +57,21 @@ Public Class Form1
             ReDim AA(nrig - 1)
             ReDim AT(nrig - 1)
             readfile.Close()
-            Dim ReadFile2 As New System.IO.StreamReader(opentxt.FileName)
-            k = 0
-            While ReadFile2.Peek <> -1
-                ReDim strings(2)
-                ln = ReadFile2.ReadLine
-                ' Runs of spaces, tabs or semicolons count as one separator. Field 0 is time and
-                ' field 1 is acceleration, and CDbl parses them with the current culture.
-                strings = ln.Split(delim, StringSplitOptions.RemoveEmptyEntries)
-                If strings.Length = 0 Then Continue While
-                AT(k) = CDbl(strings(0))
-                AA(k) = CDbl(strings(1))
-                list.Add(AT(k), AA(k))
-                k = k + 1
-            End While
-            ReadFile2.Close()
+            Using ReadFile2 As New System.IO.StreamReader(opentxt.FileName)
+                k = 0
+                While ReadFile2.Peek <> -1
+                    ReDim strings(2)
+                    ln = ReadFile2.ReadLine
+                    ' Runs of spaces, tabs or semicolons count as one separator. Field 0 is time and
+                    ' field 1 is acceleration, and CDbl parses them with the current culture.
+                    strings = ln.Split(delim, StringSplitOptions.RemoveEmptyEntries)
+                    If strings.Length = 0 Then Continue While
+                    AT(k) = CDbl(strings(0))
+                    AA(k) = CDbl(strings(1))
+                    list.Add(AT(k), AA(k))
+                    k = k + 1
+                End While
+            End Using
             ' list now holds the record, so Reset must use the record titles.
             spex = False
             ' CreateGraph adds a new curve on each call, so old curves are cleared first.
