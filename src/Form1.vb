@@ -143,7 +143,8 @@ Public Class Form1
         If saveimage.FileName <> "" Then
             Dim image As System.Drawing.Bitmap
             image = myPane.GetImage()
-            image.Save(saveimage.FileName)
+            image.Save(saveimage.FileName, System.Drawing.Imaging.ImageFormat.Bmp)
+            image.Dispose()
         End If
 
     End Sub
