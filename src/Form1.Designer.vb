@@ -29,7 +29,7 @@ Partial Class Form1
         Me.exitb = New System.Windows.Forms.Button()
         Me.opentxt = New System.Windows.Forms.OpenFileDialog()
         Me.savecsv = New System.Windows.Forms.SaveFileDialog()
-        Me.Button1 = New System.Windows.Forms.Button()
+        Me.calcb = New System.Windows.Forms.Button()
         Me.resetb = New System.Windows.Forms.Button()
         Me.getimb = New System.Windows.Forms.Button()
         Me.saveimage = New System.Windows.Forms.SaveFileDialog()
@@ -103,15 +103,15 @@ Partial Class Form1
         Me.savecsv.Filter = "File CSV|*.csv"
         Me.savecsv.Title = "Save spectrum"
         '
-        'Button1
+        'calcb
         '
-        Me.Button1.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.Button1.Location = New System.Drawing.Point(511, 41)
-        Me.Button1.Name = "Button1"
-        Me.Button1.Size = New System.Drawing.Size(75, 53)
-        Me.Button1.TabIndex = 4
-        Me.Button1.Text = "Calculate spectrum"
-        Me.Button1.UseVisualStyleBackColor = True
+        Me.calcb.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.calcb.Location = New System.Drawing.Point(511, 41)
+        Me.calcb.Name = "calcb"
+        Me.calcb.Size = New System.Drawing.Size(75, 53)
+        Me.calcb.TabIndex = 4
+        Me.calcb.Text = "Calculate spectrum"
+        Me.calcb.UseVisualStyleBackColor = True
         '
         'resetb
         '
@@ -231,7 +231,7 @@ Partial Class Form1
         Me.Controls.Add(Me.pinfc)
         Me.Controls.Add(Me.getimb)
         Me.Controls.Add(Me.resetb)
-        Me.Controls.Add(Me.Button1)
+        Me.Controls.Add(Me.calcb)
         Me.Controls.Add(Me.exitb)
         Me.Controls.Add(Me.expb)
         Me.Controls.Add(Me.openb)
@@ -252,7 +252,7 @@ Partial Class Form1
     Friend WithEvents exitb As System.Windows.Forms.Button
     Friend WithEvents opentxt As System.Windows.Forms.OpenFileDialog
     Friend WithEvents savecsv As System.Windows.Forms.SaveFileDialog
-    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents calcb As System.Windows.Forms.Button
     Friend WithEvents resetb As System.Windows.Forms.Button
     Friend WithEvents getimb As System.Windows.Forms.Button
     Friend WithEvents saveimage As System.Windows.Forms.SaveFileDialog

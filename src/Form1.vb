@@ -96,7 +96,7 @@ Public Class Form1
         End If
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+    Private Sub calcb_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles calcb.Click
         If opentxt.FileName <> "" Then
             Me.Cursor = Cursors.WaitCursor
             zgc1.GraphPane.CurveList.Clear()

@@ -52,7 +52,7 @@ Public Class FormTests
         Using form = Shown()
             Assert.True(form.zgc1.Visible)
             Assert.Equal({"Open", "Calculate spectrum", "Export CSV", "Reset plot", "Get image", "Exit"},
-                         {form.openb.Text, form.Button1.Text, form.expb.Text, form.resetb.Text, form.getimb.Text, form.exitb.Text})
+                         {form.openb.Text, form.calcb.Text, form.expb.Text, form.resetb.Text, form.getimb.Text, form.exitb.Text})
             Assert.Equal({"Interpolation", "Damping ratio", "Ductility"}, {form.Label1.Text, form.Label2.Text, form.Label3.Text})
             Assert.False(form.plast.Checked)
             Assert.False(form.duct.Enabled)

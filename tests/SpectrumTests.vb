@@ -1,14 +1,14 @@
 ' Calculate spectrum and Export CSV through Form1 with libSPEPL.so loaded, then the computation.
 Public Class SpectrumTests
     Private Shared Function Spectrum(form As Form1) As ZedGraph.IPointList
-        form.Button1.PerformClick()
+        form.calcb.PerformClick()
         Return form.zgc1.GraphPane.CurveList.Single().Points
     End Function
 
     <Fact>
     Public Sub CalculatePlotsTheElasticSpectrumOnlyAfterOpen()
         Using form = FormTests.Shown()
-            form.Button1.PerformClick()
+            form.calcb.PerformClick()
             Assert.Empty(form.zgc1.GraphPane.CurveList)
 
             Dim record = FormTests.Record(501)
