@@ -26,7 +26,7 @@ Public Class Form1
         myPane.XAxis.Title.Text = xtit
         myPane.YAxis.Title.Text = ytit
         myPane.Legend.IsVisible = False
-        Dim myCurve As LineItem = myPane.AddCurve("Record", _
+        myPane.AddCurve("Record", _
            list, Color.Blue, SymbolType.None)
 
         myPane.Chart.Fill = New Fill(Color.White)
@@ -60,7 +60,6 @@ Public Class Form1
             Using ReadFile2 As New System.IO.StreamReader(opentxt.FileName)
                 k = 0
                 While ReadFile2.Peek <> -1
-                    ReDim strings(2)
                     ln = ReadFile2.ReadLine
                     ' Runs of spaces, tabs or semicolons count as one separator. Field 0 is time and
                     ' field 1 is acceleration, and CDbl parses them with the current culture.
@@ -101,9 +100,7 @@ Public Class Form1
             Me.Cursor = Cursors.WaitCursor
             zgc1.GraphPane.CurveList.Clear()
             list.Clear()
-            Dim nhelp As New System.Globalization.NumberFormatInfo
             If System.Globalization.NumberFormatInfo.CurrentInfo.NumberDecimalSeparator = "," Then
-                nhelp.NumberDecimalSeparator = "."
                 MsgBox("Change system decimal separator to . ")
             End If
             ' Each array is passed ByRef from element 0, so the native routine reads AT and AA,
